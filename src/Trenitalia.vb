@@ -281,6 +281,50 @@ Public Class Trenitalia
     End Sub
 
     ''' <summary>
+    ''' Legge dalla pagina caricata i dettagli della proposta in elaborazione e passa alla successiva
+    ''' </summary>
+    ''' <remarks>
+    ''' Se la pagina non contiene la tabella dei risultati la ricerca termina e vengono letti i suggerimenti.
+    ''' Dopo l'ultima proposta viene visualizzato il pannello dei risultati.
+    ''' </remarks>
+    Private Sub AnalizzaPaginaRisultati()
+        Dim Righe As HtmlElementCollection = TrovaTabella()
+        Dim Celle As HtmlElementCollection
+
+        If Righe Is Nothing Then ' Nessuna tabella: stazioni errate o nessuna soluzione
+            StoCercando = False
+            LeggiSuggerimenti()
+            Exit Sub
+        End If
+
+        ' La prima riga descrive la soluzione: numero e durata complessiva. Ogni riga seguente è un treno.
+        Proposte(NumeroProposta - 1).Durata = Trim(Righe(0).GetElementsByTagName("td")(1).InnerText)
+        ReDim Proposte(NumeroProposta - 1).Treni(Righe.Count - 2)
+        For Indice As Integer = 1 To Righe.Count - 1
+            Celle = Righe(Indice).GetElementsByTagName("td")
+            With Proposte(NumeroProposta - 1).Treni(Indice - 1)
+                .Tipo = Trim(Celle(0).InnerText)
+                .Numero = Trim(Celle(1).InnerText)
+                .Nome = Trim(Celle(2).InnerText)
+                .StazPartenza = Trim(Celle(3).InnerText)
+                .OraPartenza = Trim(Celle(4).InnerText)
+                .StazArrivo = Trim(Celle(5).InnerText)
+                .OraArrivo = Trim(Celle(6).InnerText)
+                .Servizi = Trim(Celle(7).InnerText)
+                .Fermate = ""
+                If .Numero <> "" Then .Fermate = LeggiFermateIntermedie(.Numero)
+            End With
+        Next
+
+        If NumeroProposta < Proposte.Length Then ' Restano proposte da leggere
+            NumeroProposta += 1
+            Naviga()
+        Else ' StoCercando è ancora vero: Visualizza scrive le proposte
+            Visualizza(Pannello.Risultato)
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Localizza la tabella contenente le informazioni sulle proposte del viaggio
     ''' </summary>
     ''' <returns>
