@@ -96,6 +96,12 @@ Namespace Mono.WebKit
         Public ReadOnly Property HistoryCount As Integer Implements INavigation.HistoryCount
         Public Sub [Stop]() Implements INavigation.Stop
         End Sub
+        ' Il controllo ricarica quando cambia il suo stato Enabled (per esempio sotto un MsgBox): la pagina è già
+        ' caricata e non c'è nulla da ridisegnare, quindi, come per un vero aggiornamento, nessun evento.
+        Public Sub Reload() Implements INavigation.Reload
+        End Sub
+        Public Sub Reload(ByVal opzione As ReloadOption) Implements INavigation.Reload
+        End Sub
         Public Function Back() As Boolean Implements INavigation.Back
             Throw New Global.System.NotSupportedException()
         End Function
@@ -112,12 +118,6 @@ Namespace Mono.WebKit
             Throw New Global.System.NotSupportedException()
         End Sub
         Public Sub Home() Implements INavigation.Home
-            Throw New Global.System.NotSupportedException()
-        End Sub
-        Public Sub Reload() Implements INavigation.Reload
-            Throw New Global.System.NotSupportedException()
-        End Sub
-        Public Sub Reload(ByVal opzione As ReloadOption) Implements INavigation.Reload
             Throw New Global.System.NotSupportedException()
         End Sub
     End Class
