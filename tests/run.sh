@@ -15,4 +15,4 @@ for i in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/$PORTA) 2>/dev/null && break;
 export XDG_CONFIG_HOME="$PROVVISORIA/config" XDG_DATA_HOME="$PROVVISORIA/data"
 export MONO_BROWSER_ENGINE=webkit MONO_PATH="$PWD/stubs/MonoWebKit/bin/Debug/net48" http_proxy="http://127.0.0.1:$PORTA"
 PACCHETTI=$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')
-xvfb-run -a mono "$PACCHETTI/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" tests/bin/Debug/net48/ZalreRen.Tests.dll -parallel none "$@"
+xvfb-run -a mono "$PACCHETTI/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" tests/bin/Debug/net48/ZalreRen.Tests.dll -parallel none -noappdomain "$@"
