@@ -239,8 +239,8 @@ Public Class TrenitaliaTest
                                      Timer.Dispose()
                                      Assert.True(Principale.IsDisposed)
                                      S.NumeroProposte = 2
-                                     S.Reload() ' Le impostazioni salvate all'uscita
-                                     Assert.Equal(4, CInt(S.NumeroProposte))
+                                     S.Reload() ' Le impostazioni salvate all'uscita, anche quelle mai cambiate
+                                     Assert.Equal("4,True,True,True,True,True,True,False,False", Impostazioni())
                                  End Sub)
     End Sub
 

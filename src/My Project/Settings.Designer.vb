@@ -14,6 +14,17 @@ Namespace My
             If My.Application.SaveMySettingsOnExit Then My.Settings.Save()
         End Sub
 
+        ''' <summary>
+        ''' Mono salva vuote le impostazioni che hanno ancora il valore predefinito (Durata e Servizi tornerebbero
+        ''' come testo vuoto): prima di salvare ognuna riceve di nuovo il proprio valore.
+        ''' </summary>
+        Public Overrides Sub Save()
+            For Each Valore As Global.System.Configuration.SettingsPropertyValue In PropertyValues
+                Valore.PropertyValue = Valore.PropertyValue
+            Next
+            MyBase.Save()
+        End Sub
+
         Public Shared ReadOnly Property [Default]() As MySettings
             Get
                 If Not addedHandler Then
