@@ -129,8 +129,8 @@ Namespace Mono.WebKit
         Friend ReadOnly Attributi As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
         Private ReadOnly Pagina As String
         Private ReadOnly Inizio As Integer
-        ''' <summary>Dove finisce il tag di apertura e dove iniziano e finiscono il contenuto e l'elemento.</summary>
-        Friend FineApertura, InizioChiusura, Fine As Integer
+        ''' <summary>Dove finisce l'elemento nella pagina.</summary>
+        Friend Fine As Integer
 
         Friend Sub New(ByVal Nome As String, ByVal Pagina As String, ByVal Inizio As Integer)
             Me.Nome = Nome
@@ -143,9 +143,6 @@ Namespace Mono.WebKit
             If Attributi.TryGetValue(name, Valore) Then Return Valore
             Return ""
         End Function
-        Public Function HasAttribute(ByVal name As String) As Boolean Implements IElement.HasAttribute
-            Return Attributi.ContainsKey(name)
-        End Function
         Public Function GetElementsByTagName(ByVal id As String) As IElementCollection Implements IElement.GetElementsByTagName
             Return Discendenti(id)
         End Function
@@ -157,14 +154,6 @@ Namespace Mono.WebKit
         Public Property OuterHTML As String Implements IElement.OuterHTML
             Get
                 Return Pagina.Substring(Inizio, Fine - Inizio)
-            End Get
-            Set(ByVal value As String)
-                Throw New Global.System.NotSupportedException()
-            End Set
-        End Property
-        Public Property InnerHTML As String Implements IElement.InnerHTML
-            Get
-                Return Pagina.Substring(FineApertura, InizioChiusura - FineApertura)
             End Get
             Set(ByVal value As String)
                 Throw New Global.System.NotSupportedException()
@@ -212,6 +201,10 @@ Namespace Mono.WebKit
         Public Sub ScrollIntoView(ByVal alignWithTop As Boolean) Implements IElement.ScrollIntoView
             Throw New Global.System.NotSupportedException()
         End Sub
+        Public Function HasAttribute(ByVal name As String) As Boolean Implements IElement.HasAttribute
+            Throw New Global.System.NotSupportedException()
+        End Function
+        Public Property InnerHTML As String Implements IElement.InnerHTML
         Public Sub SetAttribute(ByVal name As String, ByVal value As String) Implements IElement.SetAttribute
             Throw New Global.System.NotSupportedException()
         End Sub
@@ -252,7 +245,6 @@ Namespace Mono.WebKit
                     For Livello As Integer = Aperti.Count - 1 To 1 Step -1
                         If CType(Aperti(Livello), Elemento).Nome = Nome Then
                             For Each Chiuso As Elemento In Aperti.Skip(Livello)
-                                Chiuso.InizioChiusura = Tag
                                 Chiuso.Fine = Posizione
                             Next
                             Aperti.RemoveRange(Livello, Aperti.Count - Livello)
@@ -267,15 +259,12 @@ Namespace Mono.WebKit
                         Dim Gruppi = Parti(Indice).Groups
                         Nuovo.Attributi(Gruppi(1).Value) = Decodifica(Gruppi(2).Value & Gruppi(3).Value & Gruppi(4).Value)
                     Next
-                    Nuovo.FineApertura = Posizione
-                    Nuovo.InizioChiusura = Posizione
                     Nuovo.Fine = Posizione
                     Aperti.Last.Figli.Add(Nuovo)
                     If SoloTesto.Contains(Nuovo.Nome) Then
                         Dim Chiusura As Integer = Pagina.IndexOf("</" & Nuovo.Nome, Posizione, StringComparison.OrdinalIgnoreCase)
                         If Chiusura < 0 Then Chiusura = Pagina.Length
                         Nuovo.Figli.Add(Pagina.Substring(Posizione, Chiusura - Posizione))
-                        Nuovo.InizioChiusura = Chiusura
                         Posizione = Pagina.IndexOf(">"c, Chiusura) + 1
                         If Posizione = 0 Then Posizione = Pagina.Length
                         Nuovo.Fine = Posizione
@@ -285,7 +274,6 @@ Namespace Mono.WebKit
                 End If
             End While
             For Each Chiuso As Elemento In Aperti.Skip(1) ' Elementi mai chiusi: finiscono con la pagina
-                Chiuso.InizioChiusura = Pagina.Length
                 Chiuso.Fine = Pagina.Length
             Next
         End Sub
@@ -297,26 +285,6 @@ Namespace Mono.WebKit
         Public Function GetElementsByTagName(ByVal id As String) As IElementCollection Implements IDocument.GetElementsByTagName
             Return Discendenti(id)
         End Function
-        Public ReadOnly Property DocumentElement As IElement Implements IDocument.DocumentElement
-            Get
-                Return Discendenti("html").FirstOrDefault
-            End Get
-        End Property
-        Public ReadOnly Property Body As IElement Implements IDocument.Body
-            Get
-                Return Discendenti("body").FirstOrDefault
-            End Get
-        End Property
-        Public Property Title As String Implements IDocument.Title
-            Get
-                Dim Titolo As Elemento = CType(Discendenti("title").FirstOrDefault, Elemento)
-                Return If(Titolo Is Nothing, "", Titolo.Testo())
-            End Get
-            Set(ByVal value As String)
-                Throw New Global.System.NotSupportedException()
-            End Set
-        End Property
-
         Public Event LoadStopped As EventHandler Implements IDocument.LoadStopped
         Public ReadOnly Property Active As IElement Implements IDocument.Active
         Public Property ActiveLinkColor As String Implements IDocument.ActiveLinkColor
@@ -337,6 +305,9 @@ Namespace Mono.WebKit
         Public ReadOnly Property Stylesheets As IStylesheetList Implements IDocument.Stylesheets
         Public Property VisitedLinkColor As String Implements IDocument.VisitedLinkColor
         Public ReadOnly Property Window As IWindow Implements IDocument.Window
+        Public ReadOnly Property DocumentElement As IElement Implements IDocument.DocumentElement
+        Public ReadOnly Property Body As IElement Implements IDocument.Body
+        Public Property Title As String Implements IDocument.Title
 
         Public Function CodiceHash() As Integer Implements IDocument.GetHashCode
             Return GetHashCode()
