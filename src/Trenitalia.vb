@@ -102,8 +102,8 @@ Public Class Trenitalia
     End Structure
 
     ''' <summary>
-    ''' Sized from My.Settings.NumeroProposte each time the search panel is shown; indices are
-    ''' 0-based while proposal numbers start at 1.
+    ''' Sized from My.Settings.NumeroProposte each time the search panel is shown and each time a
+    ''' search starts; indices are 0-based while proposal numbers start at 1.
     ''' </summary>
     Dim Proposte() As Proposta
     ''' <summary>
@@ -543,7 +543,9 @@ Public Class Trenitalia
             Exit Sub
         End If
 
-        ' Each search starts again from the first proposal.
+        ' Each search starts again from the first proposal, with as many proposals as the options
+        ' ask for now, even when they were changed after the search panel was shown.
+        ReDim Proposte(My.Settings.NumeroProposte - 1)
         NumeroProposta = 1
         ' StoCercando must be set before Naviga: Browser_Navigating starts the sound and
         ' Browser_DocumentCompleted analyses the page only while it is true.

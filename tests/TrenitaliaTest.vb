@@ -171,6 +171,8 @@ Public Class TrenitaliaTest
                                                                             End Sub))
                                          Const Scelte As String = "1,False,True,True,False,True,True,True,True"
                                          Assert.Equal(Scelte, Impostazioni())
+                                         Cerca(F, "Roma Termini", "Venezia") ' Senza una nuova ricerca il numero scelto vale già
+                                         Assert.DoesNotContain("Proposta 2: ", F.TextBoxRisultato.Text)
                                          Assert.Equal(Scelte, Opzioni(F, Sub(O)
                                                                             O.RadioButton5.Checked = True
                                                                             O.CheckBoxNumeroTreno.Checked = False
@@ -179,6 +181,7 @@ Public Class TrenitaliaTest
                                          Assert.Equal(Scelte, Impostazioni())
                                          Opzioni(F, Sub(O) O.ButtonRipristina.PerformClick())
                                          Assert.Equal(Predefinite, Impostazioni())
+                                         F.MenuNuovaRicerca.PerformClick()
                                          Cerca(F, "Roma Termini", "Venezia") ' Le proposte seguono le impostazioni
                                          Assert.Contains("Proposta 3: ", F.TextBoxRisultato.Text)
                                      End Using
