@@ -27,15 +27,15 @@ Public Class Opzioni
         ButtonAnnulla.SetBounds(110, 310, 70, 23)
         ButtonRipristina.SetBounds(200, 310, 70, 23)
 
-        Dim pop() As RadioButton = {RadioButton1, RadioButton2, RadioButton3, RadioButton4, RadioButton5}
+        Dim PulsantiProposte() As RadioButton = {RadioButton1, RadioButton2, RadioButton3, RadioButton4, RadioButton5}
 
         ' A stored count outside 1 to 5 leaves every option unchecked, and ButtonOk_Click then
         ' keeps the stored count unchanged.
-        For i As Integer = 0 To pop.Length - 1
+        For i As Integer = 0 To PulsantiProposte.Length - 1
             If My.Settings.NumeroProposte = (i + 1) Then
-                pop(i).Checked = True
+                PulsantiProposte(i).Checked = True
             Else
-                pop(i).Checked = False
+                PulsantiProposte(i).Checked = False
             End If
         Next
 
@@ -53,12 +53,12 @@ Public Class Opzioni
     End Sub
 
     Private Sub ButtonOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOk.Click
-        Dim pop() As RadioButton = {RadioButton1, RadioButton2, RadioButton3, RadioButton4, RadioButton5}
+        Dim PulsantiProposte() As RadioButton = {RadioButton1, RadioButton2, RadioButton3, RadioButton4, RadioButton5}
 
         ' Index i maps to count i + 1, e.g. RadioButton3 at index 2 saves 3. With no option
         ' checked the loop ends without writing.
-        For i As Integer = 0 To pop.Length - 1
-            If pop(i).Checked = True Then
+        For i As Integer = 0 To PulsantiProposte.Length - 1
+            If PulsantiProposte(i).Checked = True Then
                 My.Settings.NumeroProposte = CUShort(i + 1)
                 Exit For
             End If
