@@ -433,7 +433,7 @@ Public Class Trenitalia
     ''' Dà avvio alla ricerca dopo aver controllato la congruità dei campi della ricerca inseriti dall'utente
     ''' </summary>
     Private Sub AvviaRicerca()
-        Dim Numero As Boolean
+        Dim Valido As Boolean
         Dim Giorno As Integer
         Dim Mese As Integer
         Dim Anno As Integer
@@ -458,31 +458,31 @@ Public Class Trenitalia
         End If
 
         ' Controllo che il giorno della partenza sia un valore intero tra 1 e 31
-        Numero = False
+        Valido = False
         ' Only "1" to "31" or "01" to "09" pass. Input such as "007", " 7" or "32" is rejected,
         ' and a one-digit value is padded, e.g. "7" becomes "07".
         For Giorno = 1 To 31
             If TextBoxGiorno.Text = Giorno.ToString OrElse (Giorno < 10 AndAlso TextBoxGiorno.Text = "0" & Giorno.ToString) Then 'Soddisfa requisito
                 If TextBoxGiorno.Text.Length = 1 Then TextBoxGiorno.Text = "0" & TextBoxGiorno.Text
-                Numero = True
+                Valido = True
                 Exit For
             End If
         Next
-        If Not Numero Then 'insoddisfa requisito
+        If Not Valido Then 'insoddisfa requisito
             MsgBox("Attenzione! Inserire nel campo 'Giorno' un numero compreso da 1 a 31")
             TextBoxGiorno.Focus()
             Exit Sub
         End If
         ' Controllo che il mese della partenza sia un valore intero tra 1 e 12
-        Numero = False
+        Valido = False
         For Mese = 1 To 12
             If TextBoxMese.Text = Mese.ToString OrElse (Mese < 10 AndAlso TextBoxMese.Text = "0" & Mese.ToString) Then 'Soddisfa requisito
                 If TextBoxMese.Text.Length = 1 Then TextBoxMese.Text = "0" & TextBoxMese.Text
-                Numero = True
+                Valido = True
                 Exit For
             End If
         Next
-        If Not Numero Then ' Insoddisfa requisito
+        If Not Valido Then ' Insoddisfa requisito
             MsgBox("Attenzione! Inserire nel campo 'Mese' un numero compreso da 1 a 12")
             TextBoxMese.Focus()
             Exit Sub
@@ -504,33 +504,33 @@ Public Class Trenitalia
         End Try
 
         ' Controllo che l'ora della partenza sia un intero tra 0 e 23
-        Numero = False
+        Valido = False
         For NumeroIntero = 0 To 23
             ' Accepts "0" to "23" or a leading-zero form such as "05"; a single digit is padded to
             ' two.
             If TextBoxOra.Text = NumeroIntero.ToString OrElse (NumeroIntero < 10 AndAlso TextBoxOra.Text = "0" & NumeroIntero.ToString) Then 'Soddisfa requisito
                 If TextBoxOra.Text.Length = 1 Then TextBoxOra.Text = "0" & TextBoxOra.Text
-                Numero = True
+                Valido = True
                 Exit For
             End If
         Next
-        If Not Numero Then 'Non soddisfa requisito
+        If Not Valido Then 'Non soddisfa requisito
             MsgBox("Attenzione! Inserire nel campo 'Ora' un numero compreso da 0 a 23")
             TextBoxOra.Focus()
             Exit Sub
         End If
         ' Controllo che i minuti della partenza sia un valore intero compreso tra 0 e 59
-        Numero = False
+        Valido = False
         For NumeroIntero = 0 To 59
             ' Accepts "0" to "59" or a leading-zero form such as "08"; a single digit is padded to
             ' two.
             If TextBoxMinuti.Text = NumeroIntero.ToString OrElse (NumeroIntero < 10 AndAlso TextBoxMinuti.Text = "0" & NumeroIntero.ToString) Then 'Soddisfa requisito
                 If TextBoxMinuti.Text.Length = 1 Then TextBoxMinuti.Text = "0" & TextBoxMinuti.Text
-                Numero = True
+                Valido = True
                 Exit For
             End If
         Next
-        If Not Numero Then ' Non soddisfa requisito
+        If Not Valido Then ' Non soddisfa requisito
             MsgBox("Attenzione! Inserire nel campo 'Minuti' un numero compreso da 0 a 59")
             TextBoxMinuti.Focus()
             Exit Sub
