@@ -558,33 +558,31 @@ Public Class Trenitalia
     ''' </summary>
     Private Function ScriviOutput() As String
         Dim Sintesi As String = ""
-        ' This loop variable shadows the field of the same name, so building the output leaves the
-        ' field's value untouched.
-        For NumeroProposta As Integer = 0 To Proposte.Length - 1
+        For IndiceProposta As Integer = 0 To Proposte.Length - 1
             ' Parte descrittiva della Posizione in cui si trova la proposta corrente
-            If My.Settings.Proposta Then Sintesi &= "Proposta " & (NumeroProposta + 1).ToString & ": "
+            If My.Settings.Proposta Then Sintesi &= "Proposta " & (IndiceProposta + 1).ToString & ": "
 
             ' Parte fattuale del testo: Descrizione dell'effettiva rilevanza in senso logistico del percorso
-            If My.Settings.Cambi Then Sintesi &= "Cambi " & Proposte(NumeroProposta).NumeroCambi & ", "
-            If My.Settings.Durata Then Sintesi &= "Durata " & Proposte(NumeroProposta).Durata & ". "
+            If My.Settings.Cambi Then Sintesi &= "Cambi " & Proposte(IndiceProposta).NumeroCambi & ", "
+            If My.Settings.Durata Then Sintesi &= "Durata " & Proposte(IndiceProposta).Durata & ". "
 
-            For Indice As Integer = 0 To Proposte(NumeroProposta).Treni.Length - 1 'Scorro tutti i treni che compongono la proposta di viaggio 
-                Sintesi &= vbCrLf & Proposte(NumeroProposta).Treni(Indice).Tipo & " " 'Aggiungo il tipo del treno
+            For Indice As Integer = 0 To Proposte(IndiceProposta).Treni.Length - 1 'Scorro tutti i treni che compongono la proposta di viaggio 
+                Sintesi &= vbCrLf & Proposte(IndiceProposta).Treni(Indice).Tipo & " " 'Aggiungo il tipo del treno
 
-                If My.Settings.NumeroTreno Then Sintesi &= Proposte(NumeroProposta).Treni(Indice).Numero & " " 'Aggiungo il numero del treno se richiesto
+                If My.Settings.NumeroTreno Then Sintesi &= Proposte(IndiceProposta).Treni(Indice).Numero & " " 'Aggiungo il numero del treno se richiesto
                 If My.Settings.NomeTreno Then 'Aggiungo il nome del treno se richiesto
-                    Sintesi &= Proposte(NumeroProposta).Treni(Indice).Nome & " "
+                    Sintesi &= Proposte(IndiceProposta).Treni(Indice).Nome & " "
                 End If
 
                 ' Stops are shown only for trains with a non-blank number. The others fall back to
                 ' departure and arrival stations with their times, even when stops are enabled.
-                If My.Settings.Fermate And Proposte(NumeroProposta).Treni(Indice).Numero.Trim <> "" Then
-                    Sintesi &= Proposte(NumeroProposta).Treni(Indice).Fermate
+                If My.Settings.Fermate And Proposte(IndiceProposta).Treni(Indice).Numero.Trim <> "" Then
+                    Sintesi &= Proposte(IndiceProposta).Treni(Indice).Fermate
                 Else
-                    Sintesi &= Proposte(NumeroProposta).Treni(Indice).StazPartenza & " " & Proposte(NumeroProposta).Treni(Indice).OraPartenza & " " & Proposte(NumeroProposta).Treni(Indice).StazArrivo & " " & Proposte(NumeroProposta).Treni(Indice).OraArrivo
+                    Sintesi &= Proposte(IndiceProposta).Treni(Indice).StazPartenza & " " & Proposte(IndiceProposta).Treni(Indice).OraPartenza & " " & Proposte(IndiceProposta).Treni(Indice).StazArrivo & " " & Proposte(IndiceProposta).Treni(Indice).OraArrivo
                 End If
 
-                If My.Settings.Servizi Then Sintesi &= vbCrLf & Proposte(NumeroProposta).Treni(Indice).Servizi
+                If My.Settings.Servizi Then Sintesi &= vbCrLf & Proposte(IndiceProposta).Treni(Indice).Servizi
             Next
             Sintesi &= vbCrLf & vbCrLf
         Next
